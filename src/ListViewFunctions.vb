@@ -61,7 +61,7 @@ Friend Module ListViewFunctions
                 Return FloatValues
 
             Case "FONT-FAMILY"
-                Dim FontFamilyValues As Array = New String() {"serif", "sans-serif", "monospace", "small"}
+                Dim FontFamilyValues As Array = New String() {"serif", "sans-serif", "monospace"}
                 Return FontFamilyValues
 
             Case "FONT-SIZE"
@@ -153,20 +153,22 @@ Friend Module ListViewFunctions
                 Next
                 Return Form1.ComboBox1
             Case "HEIGHT", "LINE-HEIGHT", "MARGIN-BOTTOM", "MARGIN-LEFT", "MARGIN-RIGHT", "MARGIN-TOP", "TEXT-INDENT", "WIDTH"
+                ' Mono keeps the selected index through Clear and moves it on with each Add, out of
+                ' the list, so the selection is dropped first.
+                Form1.DomainUpDown1.SelectedIndex = -1
                 Form1.DomainUpDown1.Items.Clear()
-                ' The value must hold a number and a unit, since the first match of each is read
-                ' without a check. For "12px", Number(0) is "12" and Measure(0) is "px".
-                Dim Number As MatchCollection = System.Text.RegularExpressions.Regex.Matches(ActualCSSValue, "\d{1,3}", System.Text.RegularExpressions.RegexOptions.None)
-                ' Only the first one or two non-digit characters are taken as the unit.
-                Dim Measure As MatchCollection = System.Text.RegularExpressions.Regex.Matches(ActualCSSValue, "\D{1,2}", System.Text.RegularExpressions.RegexOptions.None)
+                ' Number is a whole number that only a unit follows, and Measure the unit after a
+                ' digit. For "12px", Number(0) is "12" and Measure(0) is "px"; "auto" has neither.
+                Dim Number As MatchCollection = System.Text.RegularExpressions.Regex.Matches(ActualCSSValue, "^\d+(?=[a-zA-Z%]*$)", System.Text.RegularExpressions.RegexOptions.None)
+                Dim Measure As MatchCollection = System.Text.RegularExpressions.Regex.Matches(ActualCSSValue, "(?<=\d)[a-zA-Z%]+$", System.Text.RegularExpressions.RegexOptions.None)
                 ' Builds 100 entries, "0px" to "99px" in the example, each carrying the value's
                 ' own unit so editing keeps it.
                 For i As Integer = 0 To 99
-                    Form1.DomainUpDown1.Items.Add(i.ToString & Measure(0).ToString)
+                    Form1.DomainUpDown1.Items.Add(i.ToString & If(Measure.Count = 0, "", Measure(0).ToString))
                 Next
-                ' The item index equals the number, so the number must lie in 0 to 99; "12px"
+                ' The item index equals the number, so only a number in 0 to 99 is selected; "12px"
                 ' selects item 12, which is "12px".
-                Form1.DomainUpDown1.SelectedIndex = CInt(Val(Number(0).ToString))
+                If Number.Count <> 0 AndAlso Val(Number(0).ToString) < 100 Then Form1.DomainUpDown1.SelectedIndex = CInt(Val(Number(0).ToString))
                 Return Form1.DomainUpDown1
             ' Colours are typed as free text; the text box's content is not set here.
             Case ("BACKGROUND-COLOR"), ("BORDER-COLOR"), ("COLOR")

@@ -28,6 +28,16 @@ Public Class GridTests
         Press(MainForm.DomainUpDown1, Keys.Escape)
         Assert.Equal("12px", MainForm.ListViewEx1.Items(1).SubItems(1).Text)
         Assert.False(MainForm.DomainUpDown1.Visible)
+
+        LoadPage("<html><body><p style=""width: auto; height: 0; margin-top: 1.5em; margin-left: 120%"">x</p></body></html>")
+        Pick("P")
+        Dim units As String() = {"", "", "em", "%"}
+        For row As Integer = 0 To 3
+            ClickCell(row, 1)
+            Assert.Equal(MainForm.ListViewEx1.Items(row).SubItems(1).Text, MainForm.DomainUpDown1.Text)
+            Assert.Equal("5" & units(row), MainForm.DomainUpDown1.Items(5))
+            Press(MainForm.DomainUpDown1, Keys.Escape)
+        Next
     End Sub
 
     <Fact>
