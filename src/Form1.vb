@@ -10,6 +10,7 @@ Public Class Form1
 
     Private Sub ClearBackColor()
         For Each tn As TreeNode In TreeView.Nodes
+            tn.BackColor = Color.White
             ClearRecursive(tn)
         Next
     End Sub
@@ -57,10 +58,13 @@ Public Class Form1
         ClearBackColor()
         Dim CurrentPosition As IHTMLElement = Me.HtmlEditorComponent.CurrentElement
         If TreeView.Nodes.Count <> 0 Then
-            ' The search covers all depths because the key may belong to any descendant.
+            ' The search covers all depths because the key may belong to any descendant. An
+            ' element with no node, such as one added since the tree was built, selects nothing.
             tn = TreeView.Nodes.Find(CurrentPosition.sourceIndex.ToString, True)
-            TreeView.SelectedNode = tn(0)
-            TreeView.SelectedNode.BackColor = Color.Yellow
+            If tn.Length <> 0 Then
+                TreeView.SelectedNode = tn(0)
+                TreeView.SelectedNode.BackColor = Color.Yellow
+            End If
         End If
 
     End Sub
@@ -128,6 +132,8 @@ Public Class Form1
             For i = 0 To ResultsString.Length - 1
                 FinalResults(i) = ResultsString(i)
                 Dim pos As Integer = InStr(FinalResults(i), ":")
+                ' An empty segment or one with no colon holds no declaration.
+                If pos = 0 Then Continue For
                 Dim ListViewItem As New ListViewItem
                 ' pos is the first colon, 1-based, so a value that holds a colon, such as a
                 ' url, stays whole.
@@ -176,7 +182,7 @@ Public Class Form1
             'this is the Value column.
             ValueSelector = ListViewFunctions.ControlSelection(e.Item.Text, e.Item.SubItems(1).Text)
 
-            ' DirectCast throws unless the selector is a Control.
+            ' Nothing, for a property with no editing control, starts no edit.
             ListViewEx1.StartEditing(DirectCast(ValueSelector, Control), e.Item, e.SubItem)
 
         End If
