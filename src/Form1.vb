@@ -4,8 +4,8 @@ Public Class Form1
     Private HtmlDoc As IHTMLDocument2
     Private root As IHTMLElement2
     Private Elem As IHTMLElement
-    Private TempElem As IHTMLElement2
-    Private tn() As TreeNode
+    Private ActiveElement As IHTMLElement2
+    Private FoundNodes() As TreeNode
     Private ElemHtml As Alsing.SourceCode.SyntaxDocument
 
     Private Sub ClearBackColor()
@@ -56,13 +56,13 @@ Public Class Form1
 
     Private Sub HtmlEditorComponent_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles HtmlEditorComponent.MouseUp
         ClearBackColor()
-        Dim CurrentPosition As IHTMLElement = Me.HtmlEditorComponent.CurrentElement
+        Dim CurrentElement As IHTMLElement = Me.HtmlEditorComponent.CurrentElement
         If TreeView.Nodes.Count <> 0 Then
             ' The search covers all depths because the key may belong to any descendant. An
             ' element with no node, such as one added since the tree was built, selects nothing.
-            tn = TreeView.Nodes.Find(CurrentPosition.sourceIndex.ToString, True)
-            If tn.Length <> 0 Then
-                TreeView.SelectedNode = tn(0)
+            FoundNodes = TreeView.Nodes.Find(CurrentElement.sourceIndex.ToString, True)
+            If FoundNodes.Length <> 0 Then
+                TreeView.SelectedNode = FoundNodes(0)
                 TreeView.SelectedNode.BackColor = Color.Yellow
             End If
         End If
@@ -103,12 +103,12 @@ Public Class Form1
         Elem.style.SetBorderStyle("solid")
         Elem.style.SetBorderWidth("1px")
 
-        TempElem = CType(HtmlEditorComponent.HtmlDocument2.GetActiveElement(), IHTMLElement2)
+        ActiveElement = CType(HtmlEditorComponent.HtmlDocument2.GetActiveElement(), IHTMLElement2)
 
         ' Scrolls only when the element's top, relative to the scroll offset, falls above the
         ' view or below the editor height minus a 50px margin. With offsetTop 600 and
         ' scrollTop 200, 400 exceeds 413 - 50 = 363, so it scrolls.
-        If CType(Elem.offsetTop - TempElem.GetScrollTop, Integer) > (Me.HtmlEditorComponent.Height - 50) Or Elem.offsetTop - TempElem.GetScrollTop < 0 Then
+        If CType(Elem.offsetTop - ActiveElement.GetScrollTop, Integer) > (Me.HtmlEditorComponent.Height - 50) Or Elem.offsetTop - ActiveElement.GetScrollTop < 0 Then
             Call Elem.scrollIntoView(System.Reflection.Missing.Value)
         End If
 
@@ -171,8 +171,8 @@ Public Class Form1
 
         If e.SubItem = 0 Then 'this is the properties column.      
             Me.ComboBox1.Items.Clear()
-            Dim StringArray As Array = ListViewFunctions.CSSProperties()
-            For Each item As String In StringArray
+            Dim Properties As Array = ListViewFunctions.CSSProperties()
+            For Each item As String In Properties
                 'this is the Properties column.
                 Me.ComboBox1.Items.Add(item)
             Next
@@ -195,9 +195,9 @@ Public Class Form1
         If Me.TreeView.Nodes.Count <> 0 Then Me.TreeView.Nodes.Remove(Me.TreeView.Nodes(0))
 
         Me.OpenFileDialog1.Filter = "HTML .htm files|*.htm*|All Files|*.*"
-        Dim myResult As String
+        Dim FileName As String
         If Me.OpenFileDialog1.ShowDialog = DialogResult.OK Then
-            myResult = Me.OpenFileDialog1.FileName
+            FileName = Me.OpenFileDialog1.FileName
         Else
             'reject the file on the way in.
             Exit Sub
@@ -206,7 +206,7 @@ Public Class Form1
         ' Design mode is set before loading so the page opens editable.
         Me.HtmlEditorComponent.IsDesignMode = True
 
-        Dim contents As String = My.Computer.FileSystem.ReadAllText(myResult)
+        Dim contents As String = My.Computer.FileSystem.ReadAllText(FileName)
         Me.HtmlEditorComponent.LoadDocument(contents)
 
         ' The body only exists once loading is complete. DoEvents lets other events run during

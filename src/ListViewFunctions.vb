@@ -109,12 +109,12 @@ Friend Module ListViewFunctions
                 Return OebColumnNumberValues
 
             Case "PAGE-BREAK-BEFORE"
-                Dim PageBreackBeforeValues As Array = New String() {"auto", "always", "left", "right"}
-                Return PageBreackBeforeValues
+                Dim PageBreakBeforeValues As Array = New String() {"auto", "always", "left", "right"}
+                Return PageBreakBeforeValues
 
             Case "PAGE-BREAK-INSIDE"
-                Dim PageBreackInsideValues As Array = New String() {"auto", "avoid"}
-                Return PageBreackInsideValues
+                Dim PageBreakInsideValues As Array = New String() {"auto", "avoid"}
+                Return PageBreakInsideValues
 
             Case "TEXT-ALIGN"
                 Dim TextAlignValues As Array = New String() {"left", "right", "center", "justify"}
@@ -129,8 +129,8 @@ Friend Module ListViewFunctions
                 Return TextIndentValues
 
             Case "WIDTH"
-                Dim TextWidthValues As Array = New String() {""}
-                Return TextWidthValues
+                Dim WidthValues As Array = New String() {""}
+                Return WidthValues
             Case Else
                 Dim DefaultValues As Array = New String() {""}
                 Return DefaultValues
