@@ -108,7 +108,7 @@ Public Class Form1
         ' Scrolls only when the element's top, relative to the scroll offset, falls above the
         ' view or below the editor height minus a 50px margin. With offsetTop 600 and
         ' scrollTop 200, 400 exceeds 413 - 50 = 363, so it scrolls.
-        If CType(Elem.offsetTop - ActiveElement.GetScrollTop, Integer) > (Me.HtmlEditorComponent.Height - 50) Or Elem.offsetTop - ActiveElement.GetScrollTop < 0 Then
+        If Elem.offsetTop - ActiveElement.GetScrollTop > (Me.HtmlEditorComponent.Height - 50) Or Elem.offsetTop - ActiveElement.GetScrollTop < 0 Then
             Call Elem.scrollIntoView(System.Reflection.Missing.Value)
         End If
 
@@ -127,18 +127,16 @@ Public Class Form1
 
         If Not StyleAttribute Is Nothing Then
             ' "color: red; width: 1px" gives the rows (color, red) and (width, 1px).
-            Dim ResultsString As String() = Split(StyleAttribute, ";")
-            Dim FinalResults(ResultsString.Length - 1) As String
-            For i = 0 To ResultsString.Length - 1
-                FinalResults(i) = ResultsString(i)
-                Dim pos As Integer = InStr(FinalResults(i), ":")
+            Dim Declarations As String() = Split(StyleAttribute, ";")
+            For i = 0 To Declarations.Length - 1
+                Dim pos As Integer = InStr(Declarations(i), ":")
                 ' An empty segment or one with no colon holds no declaration.
                 If pos = 0 Then Continue For
                 Dim ListViewItem As New ListViewItem
                 ' pos is the first colon, 1-based, so a value that holds a colon, such as a
                 ' url, stays whole.
-                ListViewItem.Text = Trim(Mid(FinalResults(i), 1, pos - 1))
-                ListViewItem.SubItems.Add(Trim(Mid(FinalResults(i), pos + 1, FinalResults(i).Length)))
+                ListViewItem.Text = Trim(Mid(Declarations(i), 1, pos - 1))
+                ListViewItem.SubItems.Add(Trim(Mid(Declarations(i), pos + 1, Declarations(i).Length)))
                 Me.ListViewEx1.Items.Add(ListViewItem)
             Next
 
@@ -147,17 +145,14 @@ Public Class Form1
     End Function
 
     Private Sub SaveCssStripButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveCssStripButton.Click
-        Dim TempArray(2) As String
         Call ClearBackColor()
 
         If Elem Is Nothing Then Exit Sub
 
         Dim FinalString As String = ""
         For i = 0 To ListViewEx1.Items.Count - 1
-            TempArray(0) = ListViewEx1.Items(i).Text
-            TempArray(1) = ListViewEx1.Items(i).SubItems(1).Text
             ' Two rows give "color:red; width:1px; ".
-            FinalString = FinalString & TempArray(0) & ":" & TempArray(1) & "; "
+            FinalString = FinalString & ListViewEx1.Items(i).Text & ":" & ListViewEx1.Items(i).SubItems(1).Text & "; "
         Next
 
         ' This replaces the whole inline style, so rows removed from the grid are dropped, and

@@ -149,7 +149,7 @@ Friend Module ListViewFunctions
                 Form1.ComboBox1.Items.Clear()
                 CSSArray = CSSValuesSelection(ActualCSSProperty)
                 For Each Item As String In CSSArray
-                    Form1.ComboBox1.Items.Add(Item.ToString)
+                    Form1.ComboBox1.Items.Add(Item)
                 Next
                 Return Form1.ComboBox1
             Case "HEIGHT", "LINE-HEIGHT", "MARGIN-BOTTOM", "MARGIN-LEFT", "MARGIN-RIGHT", "MARGIN-TOP", "TEXT-INDENT", "WIDTH"
