@@ -185,7 +185,7 @@ Namespace onlyconnect
         ''' In design mode the focus is on the BODY.
         ''' </summary>
         Public Function GetActiveElement() As IHTMLElement Implements IHTMLDocument2.GetActiveElement
-            Return New Element(Editor, Body)
+            Return GetBody()
         End Function
     End Class
 
